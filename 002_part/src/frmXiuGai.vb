@@ -1,0 +1,75 @@
+Imports System.Drawing.Drawing2D
+''' <summary>
+''' Caller sets PictureBox1.Image before showing this dialog and reads success after it closes.
+''' </summary>
+Public Class frmXiuGai
+    Dim wzX As Integer = 0
+    Dim wzY As Integer = 0
+    Public success As Boolean = False
+    Private Sub frmXiuGai_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        ' Only btnQD sets this True, so closing any other way leaves it False.
+        success = False
+        wzX = 0
+        wzY = 0
+
+        Dim pic = PictureBox1.Image
+        Dim objBmp As New Bitmap(pic, pic.Width, pic.Height) '用于计算的图像拷贝
+        Dim yuanW = objBmp.Width
+        Dim yuanH = objBmp.Height
+
+        Dim h = CInt(yuanH * 0.9)
+        Dim w As Integer = CInt(h * 0.8125)
+        Dim sy = CInt((yuanW - w) / 2)
+
+        tbX.Minimum = w - yuanW
+        tbX.Maximum = yuanW - w
+        tbX.Value = 0
+        tbY.Minimum = h - yuanH + 1
+        tbY.Maximum = yuanH - h
+        tbY.Value = 0
+
+        ' Setting Value in code raises no Scroll event, so the first preview is built here.
+        PictureBox2.Image = Cutzp(PictureBox1.Image, tbX.Value, tbY.Value)
+
+    End Sub
+    ''' <summary>
+    ''' 裁剪照片 
+    ''' </summary>
+    Public Function Cutzp(ByVal pic As System.Drawing.Image, ByVal posX As Integer, ByVal posY As Integer) As System.Drawing.Image
+        Dim objBmp As New Bitmap(pic, pic.Width, pic.Height) '用于计算的图像拷贝
+        Dim imgVal As System.Drawing.Image
+        Dim yuanW = objBmp.Width
+        Dim yuanH = objBmp.Height
+
+        ' Crop is 90% of source height at width 0.8125 of that; e.g. 400 high gives h 360, w 292.
+        Dim h = CInt(yuanH * 0.9)
+        Dim w As Integer = CInt(h * 0.8125)
+        Dim sx = CInt((yuanW - w) / 2 + posX)
+        ' With posY 0 the crop sits against the bottom edge.
+        Dim sy = yuanH - h + posY
+        ' Clone needs the rectangle inside the bitmap.
+        If sx < 0 Then sx = 0
+        If sx + w > yuanW Then sx = yuanW - w
+        If sy < 0 Then sx = 0
+        If sy + h > yuanH Then sy = yuanH - h
+
+        Dim img = New Rectangle(sx, sy, w, h)
+        Dim fmt = objBmp.PixelFormat
+        imgVal = objBmp.Clone(img, fmt)
+
+        Return imgVal
+    End Function
+
+    Private Sub tbX_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbX.Scroll
+        PictureBox2.Image = Cutzp(PictureBox1.Image, tbX.Value, tbY.Value)
+    End Sub
+
+    Private Sub btnQD_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnQD.Click
+        success = True
+        Me.Close()
+    End Sub
+
+    Private Sub tbY_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbY.Scroll
+        PictureBox2.Image = Cutzp(PictureBox1.Image, tbX.Value, tbY.Value)
+    End Sub
+End Class

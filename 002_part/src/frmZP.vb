@@ -1,0 +1,3 @@
+Public Class frmZP
+
+End Class
