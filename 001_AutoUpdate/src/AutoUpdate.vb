@@ -181,7 +181,7 @@ Public Class autoUpdate
     '取得程序目录下的完整路径，路径不在程序目录内时抛出异常
     Private Function InBase(ByVal relative As String) As String
         Dim root As String = Path.GetFullPath(basePath)
-        If Not root.EndsWith("\") Then root = root & "\"
+        If Not root.EndsWith(Path.DirectorySeparatorChar) Then root = root & Path.DirectorySeparatorChar
         Dim full As String = Path.GetFullPath(Path.Combine(root, relative))
         If Not full.StartsWith(root, StringComparison.OrdinalIgnoreCase) Then
             Throw New IOException("路径超出程序目录：" & relative)

@@ -37,6 +37,7 @@ Module globe
         Return Convert.ToBase64String(MemoryStream.ToArray)
     End Function
     Function ToDecrypt(ByVal PlainStr As String) As String
+        If PlainStr.Length = 0 Then Return ""
         Dim DbToDecrypt As Byte() = Convert.FromBase64String(PlainStr)
         Dim CryptoStream As CryptoStream
         Dim DESCryptoServiceProvider As DESCryptoServiceProvider
@@ -115,7 +116,7 @@ Module globe
                 jpegEncoder = iE
             End If
         Next
-        eParams.Param(0) = New EncoderParameter(Encoder.Quality, CLng(Quility))
+        eParams.Param(0) = New EncoderParameter(Imaging.Encoder.Quality, CLng(Quility))
         MaxPic.Save(Path.Combine(Environment.CurrentDirectory, "ls" & ".jpg"), jpegEncoder, eParams)
         bmp.Dispose()
         Dim dIn As New FileStream(Path.Combine(Environment.CurrentDirectory, "ls" & ".jpg"), IO.FileMode.Open, IO.FileAccess.Read)
