@@ -10,7 +10,9 @@ Module Program
         If args.Length >= 2 AndAlso args(0) = "--form" Then Return Dialogs.RunForm(args(1), args.Skip(2).ToArray())
         Dim runner As New NUnitTestAssemblyRunner(New DefaultTestAssemblyBuilder())
         runner.Load(Assembly.GetExecutingAssembly(), New Dictionary(Of String, Object) From {{"RunOnMainThread", True}})
-        Dim result As ITestResult = runner.Run(TestListener.NULL, TestFilter.Empty)
+        ' One argument runs the tests whose full name matches it, e.g. StudentListTests.
+        Dim filter As TestFilter = If(args.Length = 1, TestFilter.FromXml($"<filter><test re=""1"">{args(0)}</test></filter>"), TestFilter.Empty)
+        Dim result As ITestResult = runner.Run(TestListener.NULL, filter)
         Report(result)
         Console.WriteLine($"{result.PassCount} passed, {result.FailCount} failed, {result.SkipCount} skipped")
         Return If(result.FailCount > 0 OrElse result.PassCount = 0, 1, 0)

@@ -340,6 +340,9 @@ Public Class frmMain
             Exit Sub
         End Try
         BS.DataSource = datatable_excel
+        ''Mono的DataGridView只在设置DataSource时按DataPropertyName绑定列，重新设置一次
+        DataGridView1.DataSource = Nothing
+        DataGridView1.DataSource = BS
         MsgBox("恭喜您，数据顺利导入！", MsgBoxStyle.Information)
         btnLJSB.Enabled = True
         btnWJDR.Enabled = True

@@ -21,7 +21,9 @@ Namespace Aspose.Cells
                     Dim rows As New List(Of Object())
                     While reader.Read()
                         Dim values(reader.FieldCount - 1) As Object
-                        reader.GetValues(values)
+                        For i As Integer = 0 To values.Length - 1
+                            values(i) = reader.GetValue(i)
+                        Next
                         rows.Add(values)
                     End While
                     sheets.Add(New Worksheet(reader.Name, rows))

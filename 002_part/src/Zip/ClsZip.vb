@@ -47,7 +47,7 @@ Public Class ZipFloClass
 
                 buffer = New Byte(fs.Length - 1) {}
                 fs.Read(buffer, 0, buffer.Length)
-                Dim tempfile As String = entryPath.Substring((staticFile.LastIndexOf("\") + 1))
+                Dim tempfile As String = entryPath.Substring((staticFile.LastIndexOf(Path.DirectorySeparatorChar) + 1))
                 Dim entry As New ZipEntry(tempfile)
 
                 entry.DateTime = DateTime.Now
