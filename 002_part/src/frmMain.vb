@@ -152,7 +152,8 @@ Public Class frmMain
             If System.IO.File.Exists(xxpath) Then
                 Kill(xxpath)
             End If
-            bmp.Save(xxpath, jg_jpg, eps)
+            bmp.Save(Path.GetFullPath(xxpath), jg_jpg, eps) ''GDI+按原样使用路径，先规范为本机路径
+            SetJpegDpi(xxpath, fenbianlv)
             bmp.Dispose()
             lsPic = Nothing
         End If
@@ -476,7 +477,8 @@ Public Class frmMain
             If System.IO.File.Exists(xxpath) Then
                 Kill(xxpath)
             End If
-            bmp.Save(xxpath, jg_jpg, eps)
+            bmp.Save(Path.GetFullPath(xxpath), jg_jpg, eps) ''GDI+按原样使用路径，先规范为本机路径
+            SetJpegDpi(xxpath, fenbianlv)
             bmp.Dispose()
 
             Dim fs As New FileStream(xxpath, FileMode.Open, FileAccess.Read)

@@ -150,6 +150,20 @@ Module globe
             Return bmp
         End Using
     End Function
+    ''' <summary>
+    ''' libgdiplus保存JPEG时不写分辨率(JFIF头的单位为0)，此时补写为每英寸dpi点
+    ''' </summary>
+    Sub SetJpegDpi(ByVal file As String, ByVal dpi As Single)
+        Using fs As New FileStream(file, FileMode.Open, FileAccess.ReadWrite)
+            Dim head(13) As Byte
+            fs.Read(head, 0, head.Length)
+            If Encoding.ASCII.GetString(head, 6, 4) = "JFIF" AndAlso head(13) = 0 Then
+                Dim d As Integer = CInt(dpi)
+                fs.Position = 13
+                fs.Write(New Byte() {1, CByte(d >> 8), CByte(d And 255), CByte(d >> 8), CByte(d And 255)}, 0, 5)
+            End If
+        End Using
+    End Sub
     Function WriteText(ByVal img As Image, ByVal txt As String) As Image
         Dim g As Graphics
         g = Graphics.FromImage(img)
