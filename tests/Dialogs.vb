@@ -61,7 +61,12 @@ Module Dialogs
     ' Child-process mode, for code that ends the process: shows one form of the programs as its main window,
     ' clicks the named controls once it is shown, answers its dialogs and prints what they said.
     Function RunForm(ByVal typeName As String, ByVal clicks As String()) As Integer
-        Dim form As Form = CType(Activator.CreateInstance(Type.GetType(typeName, True)), Form)
+        ' Several forms, separated by ";", are shown in turn, the ones before the last as dialogs (e.g. frmLogin).
+        Dim forms As Form() = Array.ConvertAll(typeName.Split(";"c), Function(t) CType(Activator.CreateInstance(Type.GetType(t, True)), Form))
+        Dim form As Form = forms.Last()
+        For Each before As Form In forms.Take(forms.Length - 1)
+            before.ShowDialog()
+        Next
         AddHandler form.Shown, Sub() Array.ForEach(clicks, Sub(name) CObj(form.Controls.Find(name, True)(0)).PerformClick())
         echo = True
         Answer(Sub() Application.Run(form))

@@ -65,4 +65,103 @@ Public Class PhotoTests
             Assert.Greater(red, 10, "no trial mark")
         End Using
     End Sub
+
+    Private Shared ReadOnly Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+
+    <Test>
+    Public Sub FileImportCutsThePictureInFrmXiuGaiAndSavesItLikeAPhoto()
+        Dim source As String = Path.Combine(Dir, "source.jpg")
+        Using bmp As New Bitmap(640, 480), g As Graphics = Graphics.FromImage(bmp)
+            g.Clear(Color.White)
+            g.FillRectangle(Brushes.Black, 0, 0, 200, 480)
+            bmp.Save(source, Imaging.ImageFormat.Jpeg)
+        End Using
+        Using main As frmMain = StartMain()
+            Import(main, "students.xls")
+            Answer(Sub() main.btnWJDR.PerformClick(), PickFile(main.OFD, source), Sub(f) f.Close())
+            Assert.IsFalse(File.Exists(IdPhoto))
+            Dim centred, moved As Color
+            Answer(Sub() main.btnWJDR.PerformClick(), PickFile(main.OFD, source),
+                   Sub(f)
+                       Dim cut As frmXiuGai = CType(f, frmXiuGai)
+                       centred = CType(cut.PictureBox2.Image, Bitmap).GetPixel(2, 2)
+                       cut.tbX.Value = cut.tbX.Maximum
+                       GetType(TrackBar).GetMethod("OnScroll", Hidden).Invoke(cut.tbX, {EventArgs.Empty})
+                       moved = CType(cut.PictureBox2.Image, Bitmap).GetPixel(2, 2)
+                       cut.btnQD.PerformClick()
+                   End Sub)
+            Assert.That(centred.R < 50 AndAlso moved.R > 200, "the slider did not move the cut")
+            Assert.AreEqual(New Size(154, 189), main.picZP.Image.Size)
+        End Using
+        Using photo As New Bitmap(IdPhoto)
+            Assert.AreEqual({154, 189, 150.0F}, {photo.Width, photo.Height, photo.HorizontalResolution})
+            Assert.Greater(photo.GetPixel(2, 2).R, 200)
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub ClickingThePhotoShowsItLargeInFrmZP()
+        SavePhoto(Code, "2024_1", "110101200801011234.jpg")
+        Using main As frmMain = StartMain()
+            Import(main, "students.xls")
+            Dim shown As Image = Nothing
+            Answer(Sub() GetType(Control).GetMethod("OnClick", Hidden).Invoke(main.picZP, {EventArgs.Empty}),
+                   Sub(f)
+                       shown = CType(f, frmZP).picZP.Image
+                       f.Close()
+                   End Sub)
+            Assert.IsNotNull(shown)
+            Assert.AreSame(main.picZP.Image, shown)
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub SettingsWindowShowsTheStoredQualityCustomSizeAndHiddenLogin()
+        Using main As frmMain = StartMain("[setup]", "Quality=70", "show=1", "pic=100,120,96")
+            Answer(Sub() main.btnXTSZ.PerformClick(),
+                   Sub(f)
+                       Dim s As frmXTSZ = CType(f, frmXTSZ)
+                       Assert.AreEqual({70D, 96D, 100D, 120D}, {s.TrackBar1.Value, s.numFBL.Value, s.numK.Value, s.numG.Value})
+                       Assert.IsTrue(s.rp7.Checked AndAlso s.numFBL.Enabled AndAlso Not s.chkXS.Checked)
+                       Assert.AreEqual("70", s.labZL.Text)
+                       f.Close()
+                   End Sub)
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub SavedSettingsEndTheProgramAndShapeThePhotosOfTheNextStart()
+        WriteIni("[setup]", "Quality=85", "show=1", "pic=154,189,150.0")
+        Assert.AreEqual("数据保存成功！请重新启动软件！" & vbLf, RunChild("学籍照片采集.frmLogin, part;学籍照片采集.frmXTSZ, part", "rp4", "btnBC"))
+        CollectionAssert.AreEqual({"[setup]", "Quality=85", "show=1", "pic=307,378,300.0"}, File.ReadAllLines(Path.Combine(Dir, "set.ini")))
+        Using main As New frmMain
+            CollectionAssert.IsEmpty(Answer(Sub() main.Show()))
+            Import(main, "students.xls")
+            Connect(main)
+            TakePhoto(main, IdPhoto)
+        End Using
+        Using photo As New Bitmap(IdPhoto)
+            Assert.AreEqual({307, 378, 300.0F}, {photo.Width, photo.Height, photo.HorizontalResolution})
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub SoftwareUpdateLinkStartsAutoupdateFromTheSameFolder()
+        File.WriteAllText(Path.Combine(Dir, "local.xml"), "<config><items><url>http://127.0.0.1:9/</url><slient>1</slient><ver>1.0</ver></items></config>")
+        Using main As frmMain = StartMain()
+            main.labRJGX.PerformClick()
+        End Using
+        Assert.IsTrue(WaitFor(Function() Directory.Exists(Path.Combine(Dir, "update")), 20), "autoupdate.exe did not start")
+        Assert.IsTrue(WaitFor(Function() Not UpdaterRunning(), 20))
+    End Sub
+
+    Private Shared Function UpdaterRunning() As Boolean
+        For Each p As String In Directory.GetDirectories("/proc")
+            Try
+                If File.ReadAllText(p & "/cmdline").Contains("autoupdate.exe") Then Return True
+            Catch ex As IOException
+            End Try
+        Next
+        Return False
+    End Function
 End Class

@@ -32,8 +32,8 @@ Public MustInherit Class ProgramFolder
     End Sub
 
     ' The main window as the program starts it, past the login window.
-    Protected Shared Function StartMain() As 学籍照片采集.frmMain
-        WriteIni("[setup]", "Quality=85", "show=1", "pic=154,189,150.0")
+    Protected Shared Function StartMain(ByVal ParamArray ini As String()) As 学籍照片采集.frmMain
+        WriteIni(If(ini.Length > 0, ini, {"[setup]", "Quality=85", "show=1", "pic=154,189,150.0"}))
         Dim main As New 学籍照片采集.frmMain
         Answer(Sub() main.Show())
         Return main

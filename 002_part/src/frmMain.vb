@@ -523,7 +523,7 @@ Public Class frmMain
     Private Sub labRJGX_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labRJGX.Click
         Dim exepath As String = IIf(My.Application.Info.DirectoryPath.EndsWith("\"), My.Application.Info.DirectoryPath, My.Application.Info.DirectoryPath + "\")
         exepath &= "autoupdate.exe"
-        Run(exepath)
+        Run(Path.GetFullPath(exepath)) ''规范为本机路径，程序才能在自己的目录里找到所需文件
     End Sub
 
     Private Sub btnXTSZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnXTSZ.Click
