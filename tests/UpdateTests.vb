@@ -53,16 +53,20 @@ Public Class UpdateTests
             "<kills><AppName>upd_victim</AppName></kills><runs><AppName>after.sh</AppName></runs></update>")
         File.WriteAllText(Path.Combine(served, "readme.txt"), "readme " & ver)
         File.WriteAllText(Path.Combine(served, "data.txt"), New String("x"c, 100000))
+        File.WriteAllText(Path.Combine(Dir, "after.sh"), "#!/bin/sh" & vbLf & "echo ran > """ & Path.Combine(Dir, "ran.txt") & """" & vbLf)
+        MakeExecutable("after.sh")
+    End Sub
+
+    Private Shared Sub MakeExecutable(ByVal name As String)
+        Process.Start("chmod", "+x """ & Path.Combine(Dir, name) & """").WaitForExit()
     End Sub
 
     <Test>
     Public Sub UpdateDownloadsKillsCopiesRunsAndReportsSuccess()
         WriteLocal("1.0", "0")
         Serve("1.1", "0")
-        File.WriteAllText(Path.Combine(Dir, "after.sh"), "#!/bin/sh" & vbLf & "echo ran > """ & Path.Combine(Dir, "ran.txt") & """" & vbLf)
-        Process.Start("chmod", "+x """ & Path.Combine(Dir, "after.sh") & """").WaitForExit()
         File.Copy("/bin/sleep", Path.Combine(Dir, "upd_victim"))
-        Process.Start("chmod", "+x """ & Path.Combine(Dir, "upd_victim") & """").WaitForExit()
+        MakeExecutable("upd_victim")
         Dim victim As Process = Process.Start(Path.Combine(Dir, "upd_victim"), "60")
 
         Assert.AreEqual("软件更新成功！" & vbLf, RunChild(Updater))
@@ -78,9 +82,9 @@ Public Class UpdateTests
     Public Sub SilentUpdateShowsNoMessage()
         WriteLocal("1.0", "1")
         Serve("1.1", "1")
-        File.WriteAllText(Path.Combine(Dir, "after.sh"), "")
         Assert.AreEqual("", RunChild(Updater))
         Assert.AreEqual("readme 1.1", File.ReadAllText(Path.Combine(Dir, "readme.txt")))
+        StringAssert.Contains("<ver>1.1</ver>", File.ReadAllText(Path.Combine(Dir, "local.xml")), "the silent update did not finish")
     End Sub
 
     <Test>
