@@ -44,6 +44,19 @@ Public Class PhotoTests
     End Sub
 
     <Test>
+    Public Sub F4OpensThePropertyPageAndF5StopsTheCameraOnlyAfterF3()
+        Using main As frmMain = StartMain()
+            Import(main, "students.xls")
+            Dim press = Sub(key As Keys) GetType(Control).GetMethod("OnKeyDown", Hidden).Invoke(main, {New KeyEventArgs(key)})
+            CollectionAssert.IsEmpty(Answer(Sub() press(Keys.F4)))
+            press(Keys.F3)
+            Assert.AreEqual({"Stand-in camera"}, Answer(Sub() press(Keys.F4)))
+            press(Keys.F5)
+            Assert.IsNull(main.VideoSourcePlayer.VideoSource)
+        End Using
+    End Sub
+
+    <Test>
     Public Sub PhotoIsCutMarkedScaledAndSavedAtEachStudentsPath()
         Using main As frmMain = StartMain()
             Import(main, "students.xls")

@@ -6,6 +6,7 @@ Public MustInherit Class ProgramFolder
     Protected Shared ReadOnly Dir As String = AppDomain.CurrentDomain.BaseDirectory
     Private saved As Dictionary(Of String, Byte())
     Private before As HashSet(Of String)
+    Private ReadOnly searchPath As String = Environment.GetEnvironmentVariable("PATH")
 
     <SetUp>
     Public Sub SaveFolder()
@@ -25,7 +26,21 @@ Public MustInherit Class ProgramFolder
         For Each pair In saved
             File.WriteAllBytes(Path.Combine(Dir, pair.Key), pair.Value)
         Next
+        Environment.SetEnvironmentVariable("PATH", searchPath)
     End Sub
+
+    Protected Shared Sub MakeExecutable(ByVal name As String)
+        Process.Start("chmod", "+x """ & Path.Combine(Dir, name) & """").WaitForExit()
+    End Sub
+
+    ' Puts first on PATH an xdg-open that writes what it is asked to open into the file returned.
+    Protected Shared Function RecordXdgOpen() As String
+        Directory.CreateDirectory(Path.Combine(Dir, "xdg"))
+        File.WriteAllText(Path.Combine(Dir, "xdg", "xdg-open"), "#!/bin/sh" & vbLf & "cd """ & Dir & """ && echo ""$1"" > opened.tmp && mv opened.tmp opened.txt" & vbLf)
+        MakeExecutable(Path.Combine("xdg", "xdg-open"))
+        Environment.SetEnvironmentVariable("PATH", Path.Combine(Dir, "xdg") & ":" & Environment.GetEnvironmentVariable("PATH"))
+        Return Path.Combine(Dir, "opened.txt")
+    End Function
 
     Protected Shared Sub WriteIni(ByVal ParamArray lines As String())
         File.WriteAllLines(Path.Combine(Dir, "set.ini"), lines)

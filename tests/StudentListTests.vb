@@ -66,10 +66,13 @@ Public Class StudentListTests
     Public Sub NotPhotographedReportListsStudentsWithoutAPhotoFile()
         SavePhoto(Code, "2024_1", "110101200801011234.jpg")
         SavePhoto(Code, "无身份证学生", Code & "_2_王五.jpg")
+        Dim opened As String = RecordXdgOpen()
         Using main As frmMain = StartMain()
             Import(main, "students.xls")
             main.ToolStripButton1.PerformClick()
         End Using
+        Assert.IsTrue(WaitFor(Function() File.Exists(opened)), "the report was not opened")
+        Assert.AreEqual(Path.Combine(Dir, "未照相统计.txt") & vbLf, File.ReadAllText(opened))
         Dim report As String() = File.ReadAllLines(Path.Combine(Dir, "未照相统计.txt"))
         Assert.AreEqual(1, report.Count(Function(l) l.StartsWith("第")))
         StringAssert.Contains("李四", report.Single(Function(l) l.StartsWith("第")))

@@ -1,6 +1,7 @@
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
+Imports System.Reflection
 Imports NUnit.Framework
 
 ' autoupdate.exe's update against a local python3 http.server, run as a child process since every outcome ends the program.
@@ -50,15 +51,11 @@ Public Class UpdateTests
             $"<update><items><url>http://127.0.0.1:{port}/</url><slient>{slient}</slient><ver>{ver}</ver><title>新版本{ver}</title></items>" &
             "<files><sourcefile>readme.txt</sourcefile><targetfile>readme.txt</targetfile></files>" &
             "<files><sourcefile>data.txt</sourcefile><targetfile>data\data.txt</targetfile></files>" &
-            "<kills><AppName>upd_victim</AppName></kills><runs><AppName>after.sh</AppName></runs></update>")
+            "<kills><AppName>upd_victim</AppName></kills><kills><AppName>upd_part</AppName></kills><runs><AppName>after.sh</AppName></runs></update>")
         File.WriteAllText(Path.Combine(served, "readme.txt"), "readme " & ver)
         File.WriteAllText(Path.Combine(served, "data.txt"), New String("x"c, 100000))
         File.WriteAllText(Path.Combine(Dir, "after.sh"), "#!/bin/sh" & vbLf & "echo ran > """ & Path.Combine(Dir, "ran.txt") & """" & vbLf)
         MakeExecutable("after.sh")
-    End Sub
-
-    Private Shared Sub MakeExecutable(ByVal name As String)
-        Process.Start("chmod", "+x """ & Path.Combine(Dir, name) & """").WaitForExit()
     End Sub
 
     <Test>
@@ -68,6 +65,8 @@ Public Class UpdateTests
         File.Copy("/bin/sleep", Path.Combine(Dir, "upd_victim"))
         MakeExecutable("upd_victim")
         Dim victim As Process = Process.Start(Path.Combine(Dir, "upd_victim"), "60")
+        File.Copy(Path.Combine(Dir, "part.exe"), Path.Combine(Dir, "upd_part.exe"))
+        Dim monoVictim As Process = Process.Start(New ProcessStartInfo("mono", "upd_part.exe") With {.WorkingDirectory = Dir, .UseShellExecute = False})
 
         Assert.AreEqual("软件更新成功！" & vbLf, RunChild(Updater))
         Assert.AreEqual("readme 1.1", File.ReadAllText(Path.Combine(Dir, "readme.txt")))
@@ -75,7 +74,18 @@ Public Class UpdateTests
         Assert.IsFalse(File.Exists(Path.Combine(Dir, "update", "readme.txt")))
         StringAssert.Contains("<ver>1.1</ver>", File.ReadAllText(Path.Combine(Dir, "local.xml")))
         Assert.IsTrue(victim.WaitForExit(5000), "the listed process was not killed")
+        Assert.IsTrue(monoVictim.WaitForExit(5000), "the listed Mono program was not killed")
         Assert.IsTrue(WaitFor(Function() File.Exists(Path.Combine(Dir, "ran.txt")), 5), "the listed program was not run")
+    End Sub
+
+    <Test>
+    Public Sub VisitSiteLinkHandsTheAddressToXdgOpen()
+        Dim opened As String = RecordXdgOpen()
+        Using form As New AutoUpdate.autoUpdate
+            GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.LinkLabel1, {New LinkLabelLinkClickedEventArgs(form.LinkLabel1.Links(0))})
+        End Using
+        Assert.IsTrue(WaitFor(Function() File.Exists(opened)))
+        Assert.AreEqual("http://www.vendor.example" & vbLf, File.ReadAllText(opened))
     End Sub
 
     <Test>

@@ -144,6 +144,7 @@ Public Class autoUpdate
     Public Function KillRun(ByVal Pro As String) As Boolean
         Try
             Dim ProcessList As Process() = Diagnostics.Process.GetProcessesByName(Pro)
+            If ProcessList.Length = 0 Then ProcessList = Array.FindAll(Process.GetProcesses(), Function(p) MonoRuns(p.Id, Pro & ".exe"))  ''Mono 下的程序进程名为 mono-sgen
             If ProcessList.Length > 0 Then
                 Dim s As String = ProcessList(0).MainModule.FileName
                 ProcessList(0).Kill()
@@ -153,12 +154,25 @@ Public Class autoUpdate
             Return False
         End Try
     End Function
+    '进程是否以 mono 运行名为 exe 的程序
+    Private Function MonoRuns(ByVal id As Integer, ByVal exe As String) As Boolean
+        Try
+            Dim args As String() = File.ReadAllText("/proc/" & id & "/cmdline").Split(ChrW(0))
+            Return Path.GetFileName(args(0)).StartsWith("mono") AndAlso Array.Exists(args, Function(a) Path.GetFileName(a) = exe)
+        Catch ex As Exception
+            Return False
+        End Try
+    End Function
     '运行程序
     Public Function Run(ByVal Pro As String) As Boolean
         Dim extProc As Process = New Process()
         extProc.StartInfo.FileName = Pro
         extProc.StartInfo.Arguments = ""
-        extProc.Start()
+        Try
+            extProc.Start()
+        Catch ex As System.ComponentModel.Win32Exception When Environment.OSVersion.Platform = PlatformID.Unix
+            Process.Start("xdg-open", """" & Pro & """")  ''Mono 6.6 起网址和文档不再交给 xdg-open
+        End Try
     End Function
 
     '检查并创建文件在客户端的路径

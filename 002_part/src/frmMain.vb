@@ -50,6 +50,12 @@ Public Class frmMain
         If (e.KeyCode = Keys.F3) And btnLJSB.Enabled Then
             btnLJSB_Click(Me, Nothing)
         End If
+        If (e.KeyCode = Keys.F4) And btnSBSX.Enabled Then
+            btnSBSX_Click(Me, Nothing)
+        End If
+        If (e.KeyCode = Keys.F5) And btnGBSB.Enabled Then
+            btnGBSB_Click(Me, Nothing)
+        End If
     End Sub
 
     '加载窗口
@@ -561,6 +567,6 @@ Public Class frmMain
         swr.WriteLine("----------------------------------------------------------------")
         swr.WriteLine("共有" & DataGridView1.Rows.Count & "人，其中" & sl & "人未照相！")
         swr.Close()
-        Run(ydir & "未照相统计.txt")
+        Run(Path.GetFullPath(ydir & "未照相统计.txt"))
     End Sub
 End Class

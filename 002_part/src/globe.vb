@@ -181,6 +181,11 @@ Module globe
             myProcess.StartInfo.Arguments = ""
             myProcess.Start()
 
+        Catch ex As System.ComponentModel.Win32Exception When Environment.OSVersion.Platform = PlatformID.Unix
+            Try
+                Process.Start("xdg-open", """" & Pro & """")  ''Mono 6.6 起文档不再交给 xdg-open
+            Catch
+            End Try
         Catch ex As Exception
 
         End Try
