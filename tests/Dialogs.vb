@@ -2,7 +2,7 @@ Imports System.Reflection
 
 ' Answers the modal windows that the code under test opens, as a user would, and records what each said.
 Module Dialogs
-    Private ReadOnly Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
+    Friend ReadOnly Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
     Private echo As Boolean
 
     ' Runs action; each modal window that opens meanwhile goes to the next answer, or is answered Yes/OK when none is left.

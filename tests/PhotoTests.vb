@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Reflection
 Imports AForge.Video.DirectShow
 Imports NUnit.Framework
 Imports 学籍照片采集
@@ -78,8 +77,6 @@ Public Class PhotoTests
             Assert.Greater(red, 10, "no trial mark")
         End Using
     End Sub
-
-    Private Shared ReadOnly Hidden As BindingFlags = BindingFlags.NonPublic Or BindingFlags.Instance
 
     <Test>
     Public Sub FileImportCutsThePictureInFrmXiuGaiAndSavesItLikeAPhoto()

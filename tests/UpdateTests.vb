@@ -1,7 +1,6 @@
 Imports System.IO
 Imports System.Net
 Imports System.Net.Sockets
-Imports System.Reflection
 Imports NUnit.Framework
 
 ' autoupdate.exe's update against a local python3 http.server, run as a child process since every outcome ends the program.
@@ -82,7 +81,7 @@ Public Class UpdateTests
     Public Sub VisitSiteLinkHandsTheAddressToXdgOpen()
         Dim opened As String = RecordXdgOpen()
         Using form As New AutoUpdate.autoUpdate
-            GetType(LinkLabel).GetMethod("OnLinkClicked", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form.LinkLabel1, {New LinkLabelLinkClickedEventArgs(form.LinkLabel1.Links(0))})
+            GetType(LinkLabel).GetMethod("OnLinkClicked", Hidden).Invoke(form.LinkLabel1, {New LinkLabelLinkClickedEventArgs(form.LinkLabel1.Links(0))})
         End Using
         Assert.IsTrue(WaitFor(Function() File.Exists(opened)))
         Assert.AreEqual("http://www.vendor.example" & vbLf, File.ReadAllText(opened))
