@@ -36,10 +36,10 @@ Public Class autoUpdate
             Application.DoEvents()
 
             If Not basePath.EndsWith("\") Then basePath = basePath & "\"
-            dsLocalConfig.ReadXml(basePath & "local.xml")      '待更新客户端
             If Not File.Exists(basePath & "local.xml") Then
                 Call UpdateError("本地配置文件不存在！")
             End If
+            dsLocalConfig.ReadXml(basePath & "local.xml")      '待更新客户端
             baseUrl = dsLocalConfig.Tables("items").Rows(0).Item("url")      '<URL>http://server:8080/</URL>
             slient = IIf(dsLocalConfig.Tables("items").Rows(0).Item("slient") = "0", False, True)
             If slient Then Me.Hide()
@@ -68,8 +68,8 @@ Public Class autoUpdate
                 Dim filename As String = qz(qz.Length - 1)
                 labRW.Text = "正在下载" & filename & "(已下载" & jdRW.Value & "/" & jdRW.Maximum & "个)         " & Format(jdRW.Value / jdRW.Maximum * 100, "0.0") & "%"
                 Application.DoEvents()
-                Me.CheckDir(r("targetfile"))
-                Call Me.DownFile(baseUrl & f, InBase("update\" & filename), filename)    '传送远程升级文件，存在update中
+                Me.CheckDir("update\" & r("targetfile"))
+                Call Me.DownFile(baseUrl & f, InBase("update\" & r("targetfile")), filename)    '传送远程升级文件，按目标路径存在update中
                 jdRW.Value = jdRW.Value + 1
             Next
 
@@ -86,9 +86,9 @@ Public Class autoUpdate
                 labRW.Text = "正在更新文件" & filename & "......"
                 Application.DoEvents()
 
-                System.IO.File.Copy(InBase("update\" & filename), InBase(Me.CheckDir(r("targetfile"))), True)     '拷贝下载的文件到待更新软件
+                System.IO.File.Copy(InBase("update\" & r("targetfile")), InBase(Me.CheckDir(r("targetfile"))), True)     '拷贝下载的文件到待更新软件
                 Application.DoEvents()
-                System.IO.File.Delete(InBase("update\" & filename))      '删除下载的文件
+                System.IO.File.Delete(InBase("update\" & r("targetfile")))      '删除下载的文件
             Next
 
             '执行需要执行的
@@ -114,7 +114,7 @@ Public Class autoUpdate
             Dim hResp As HttpWebResponse = hReq.GetResponse()           '获取请求的HttpWebResponse对象
             '获取初始数据
             Dim totalDownloadedByte As Long = hResp.ContentLength                    '文件总大小
-            jdXX.Maximum = totalDownloadedByte
+            If totalDownloadedByte >= 0 Then jdXX.Maximum = totalDownloadedByte '长度未知时为-1
 
             '把数据写入文件
             Dim respStream As Stream = hResp.GetResponseStream()                         '通过HttpWebResponse对象获取数据流的字节数组
@@ -126,7 +126,7 @@ Public Class autoUpdate
                 CurrentFilesize = osize + CurrentFilesize
                 Application.DoEvents()
                 fs.Write(by, 0, osize)
-                jdXX.Value = CurrentFilesize
+                jdXX.Value = Math.Min(CurrentFilesize, jdXX.Maximum)
                 osize = respStream.Read(by, 0, by.Length)
                 labXX.Text = shortfilename & "共" & Int(totalDownloadedByte / 1024) & "KB，已下载" & Int(CurrentFilesize / 1024) & "KB    " & Format(CurrentFilesize / totalDownloadedByte * 100, "0.0") & "%"
             End While
@@ -145,10 +145,9 @@ Public Class autoUpdate
         Try
             Dim ProcessList As Process() = Diagnostics.Process.GetProcessesByName(Pro)
             If ProcessList.Length = 0 Then ProcessList = Array.FindAll(Process.GetProcesses(), Function(p) MonoRuns(p.Id, Pro & ".exe"))  ''Mono 下的程序进程名为 mono-sgen
-            If ProcessList.Length > 0 Then
-                Dim s As String = ProcessList(0).MainModule.FileName
-                ProcessList(0).Kill()
-            End If
+            For Each p As Process In ProcessList    '关闭每个实例
+                p.Kill()
+            Next
             Return True
         Catch ex As Exception
             Return False
@@ -170,8 +169,10 @@ Public Class autoUpdate
         extProc.StartInfo.Arguments = ""
         Try
             extProc.Start()
+            Return True
         Catch ex As System.ComponentModel.Win32Exception When Environment.OSVersion.Platform = PlatformID.Unix
             Process.Start("xdg-open", """" & Pro & """")  ''Mono 6.6 起网址和文档不再交给 xdg-open
+            Return True
         End Try
     End Function
 
@@ -214,6 +215,7 @@ Public Class autoUpdate
                 If b > a Then   '版本较高
                     Return True
                 End If
+                If b < a Then Exit For   '前面的部分较低，版本较旧
             Next
             MsgBox("已经是最新版本！", vbInformation, Me.Text)   '如不相符，证明已是最新版本
             End  '当前版本已经更新到最新版本．
