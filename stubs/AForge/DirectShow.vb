@@ -113,7 +113,7 @@ Namespace AForge.Video.DirectShow
             Loop Until stopEvent.WaitOne(40)
         End Sub
 
-        ' Draws one frame: a sky, a head and shoulders that drift, and the frame's number.
+        ' Draws one frame: a sky and a head and shoulders that drift. No text: libgdiplus's text drawing is not safe from two threads at once.
         Private Sub Raise(ByVal handler As NewFrameEventHandler, ByVal size As Size)
             If handler Is Nothing Then Return
             Dim n As Integer = Interlocked.Increment(frameNumber)
@@ -122,7 +122,6 @@ Namespace AForge.Video.DirectShow
                 Dim x As Integer = size.Width \ 2 + CInt(size.Width / 8 * Math.Sin(n / 10))
                 g.FillEllipse(Brushes.Navy, x - size.Width \ 4, size.Height * 2 \ 3, size.Width \ 2, size.Height)
                 g.FillEllipse(Brushes.PeachPuff, x - size.Width \ 8, size.Height \ 4, size.Width \ 4, size.Height \ 2)
-                g.DrawString(n.ToString(), SystemFonts.DefaultFont, Brushes.White, 4, 4)
                 handler(Me, New NewFrameEventArgs(frame))
             End Using
         End Sub
