@@ -8,7 +8,7 @@ Public Class PhotoTests
 
     Private Const Code As String = "3101010001"
     Private ReadOnly IdPhoto As String = Path.Combine(Dir, Code, "2024_1", "110101200801011234.jpg")
-    Private ReadOnly NoIdPhoto As String = Path.Combine(Dir, Code, "无身份证学生", Code & "_2_王五.jpg")
+    Private ReadOnly NoIdPhoto As String = Path.Combine(Dir, Code, "无身份证学生", Code & "_2024_2_王五.jpg")
 
     Private Shared Function Connect(ByVal main As frmMain) As Integer()
         Dim frames(0) As Integer
@@ -65,6 +65,7 @@ Public Class PhotoTests
             TakePhoto(main, NoIdPhoto)
             Assert.AreEqual(New Size(154, 189), main.picZP.Image.Size)
         End Using
+        Assert.AreEqual(New Size(300, 369), CuteZP(New Bitmap(300, 400)).Size, "a 3:4 picture is cut to 26:32")
         Using photo As New Bitmap(IdPhoto)
             Assert.AreEqual({154, 189, 150.0F}, {photo.Width, photo.Height, photo.HorizontalResolution})
             Dim red As Integer = 0
@@ -75,6 +76,40 @@ Public Class PhotoTests
                 Next
             Next
             Assert.Greater(red, 10, "no trial mark")
+        End Using
+    End Sub
+
+    <Test>
+    Public Sub SnapshotsFromTheCameraThreadAreSavedOnTheWindowThreadForTheStudentTheyWereTakenFor()
+        Using main As frmMain = StartMain()
+            Import(main, "students.xls")
+            Connect(main)
+            GetType(Control).GetMethod("OnClick", Hidden).Invoke(main.Button1, {EventArgs.Empty}) ''隐藏的“5秒一张测试”
+            main.Timer1.Interval = 1000
+            Assert.IsTrue(WaitFor(Function() File.Exists(IdPhoto)), "the timer's first photo was not saved for the first student")
+            main.Timer1.Enabled = False
+            Assert.IsTrue(WaitFor(Function() main.btnPZ.Enabled))
+            Assert.AreEqual(1, main.BS.Position)
+            File.Delete(IdPhoto)
+            main.BS.MoveFirst()
+            Dim failure As Exception = Nothing
+            Dim camera As New Threading.Thread(
+                Sub()
+                    Try
+                        GetType(frmMain).GetMethod("ShowSnapshot", Hidden).Invoke(main, {New Bitmap(640, 480)})
+                    Catch ex As Reflection.TargetInvocationException
+                        failure = ex.InnerException
+                    End Try
+                End Sub)
+            Control.CheckForIllegalCrossThreadCalls = True
+            Try
+                camera.Start()
+                Assert.IsTrue(WaitFor(Function() Not camera.IsAlive))
+            Finally
+                Control.CheckForIllegalCrossThreadCalls = False
+            End Try
+            Assert.IsNull(failure)
+            Assert.IsTrue(File.Exists(IdPhoto))
         End Using
     End Sub
 

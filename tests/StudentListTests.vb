@@ -65,7 +65,7 @@ Public Class StudentListTests
     <Test>
     Public Sub NotPhotographedReportListsStudentsWithoutAPhotoFile()
         SavePhoto(Code, "2024_1", "110101200801011234.jpg")
-        SavePhoto(Code, "无身份证学生", Code & "_2_王五.jpg")
+        SavePhoto(Code, "无身份证学生", Code & "_2024_2_王五.jpg")
         Dim opened As String = RecordXdgOpen()
         Using main As frmMain = StartMain()
             Import(main, "students.xls")
@@ -82,7 +82,7 @@ Public Class StudentListTests
     <Test>
     Public Sub OneKeyZipPacksEachClassFolderAndUnZipToDirRestoresIt()
         SavePhoto(Code, "2024_1", "110101200801011234.jpg")
-        SavePhoto(Code, "无身份证学生", Code & "_2_王五.jpg")
+        SavePhoto(Code, "无身份证学生", Code & "_2024_2_王五.jpg")
         Using main As frmMain = StartMain()
             Import(main, "students.xls")
             CollectionAssert.AreEqual({"您确定要对照片文件夹" & Code & "进行压缩处理吗？", "压缩完成！"}, Answer(Sub() main.btnYJYS.PerformClick()))
@@ -91,7 +91,7 @@ Public Class StudentListTests
         Dim zip As New Zip.RunZip
         zip.UnZipToDir(Path.Combine(Dir, Code, "2024_1.zip"), target)
         zip.UnZipToDir(Path.Combine(Dir, Code, "无身份证学生.zip"), target)
-        CollectionAssert.AreEquivalent({"110101200801011234.jpg", Code & "_2_王五.jpg"}, Directory.GetFiles(target).Select(AddressOf Path.GetFileName))
+        CollectionAssert.AreEquivalent({"110101200801011234.jpg", Code & "_2024_2_王五.jpg"}, Directory.GetFiles(target).Select(AddressOf Path.GetFileName))
     End Sub
 
     <Test>
@@ -104,7 +104,7 @@ Public Class StudentListTests
     End Sub
 
     <Test>
-    Public Sub UnZipToDirKeepsSubfoldersAndSkipsAnEntryThatWouldLeaveTheFolder()
+    Public Sub UnZipToDirKeepsSubfoldersSkipsAnEntryThatWouldLeaveTheFolderAndFailsOnADamagedArchive()
         Dim file As String = Path.Combine(Dir, "test.zip")
         Using s As New ICSharpCode.SharpZipLib.Zip.ZipOutputStream(IO.File.Create(file))
             For Each name As String In {"a.jpg", "sub/b.jpg", "../evil.txt"}
@@ -117,5 +117,7 @@ Public Class StudentListTests
         Assert.AreEqual(3, New FileInfo(Path.Combine(target, "sub", "b.jpg")).Length)
         Assert.IsTrue(IO.File.Exists(Path.Combine(target, "a.jpg")))
         Assert.IsFalse(IO.File.Exists(Path.Combine(Dir, "evil.txt")))
+        IO.File.WriteAllBytes(file, IO.File.ReadAllBytes(file).Take(40).ToArray())
+        Assert.Throws(Of IOException)(Sub() Call New Zip.RunZip().UnZipToDir(file, target))
     End Sub
 End Class

@@ -95,20 +95,24 @@ Public Class frmMain
 
 
     Private Sub ShowSnapshot(ByVal snapshot As Bitmap)
-        picZP.Image = Nothing
         ' 确保非 GUI 线程不设置图片
         If Me.InvokeRequired Then
             Me.Invoke(New Action(Of Bitmap)(AddressOf ShowSnapshot), snapshot)
         Else
+            If picZP.Image IsNot Nothing Then picZP.Image.Dispose() '换下的照片
+            picZP.Image = Nothing
 
             btnPZ.Enabled = True
 
+            Dim cut As Image = CuteZP(snapshot)
             If syb = True Then
-                lsPic = ChangePicResolution(WriteText(CuteZP(snapshot), "请购买正式版"), kuandu, gaodu, fenbianlv)
+                lsPic = ChangePicResolution(WriteText(cut, "请购买正式版"), kuandu, gaodu, fenbianlv)
             Else
-                lsPic = ChangePicResolution(CuteZP(snapshot), kuandu, gaodu, fenbianlv)
+                lsPic = ChangePicResolution(cut, kuandu, gaodu, fenbianlv)
 
             End If
+            cut.Dispose()
+            snapshot.Dispose()
 
 
             Dim sp As New System.Media.SoundPlayer(My.Application.Info.DirectoryPath + "\sound.wav")
@@ -134,7 +138,7 @@ Public Class frmMain
                 If Not (System.IO.Directory.Exists(imagepath & labXXBSM.Text & "\无身份证学生")) Then
                     System.IO.Directory.CreateDirectory(imagepath & labXXBSM.Text & "\无身份证学生")
                 End If
-                xxpath = imagepath & labXXBSM.Text & "\无身份证学生\" & labXXBSM.Text & "_" & labBH.Text & "_" & labXM.Text
+                xxpath = imagepath & labXXBSM.Text & "\无身份证学生\" & labXXBSM.Text & "_" & labNJ.Text & "_" & labBH.Text & "_" & labXM.Text
             End If
             zps += 1
             xxpath &= ".jpg"
@@ -162,6 +166,7 @@ Public Class frmMain
             SetJpegDpi(xxpath, fenbianlv)
             bmp.Dispose()
             lsPic = Nothing
+            If Timer1.Enabled Then BS.MoveNext() '定时拍照：保存后再到下一个学生
         End If
 
 
@@ -369,14 +374,17 @@ Public Class frmMain
 
             imagepath &= labXXBSM.Text & "\" & labNJ.Text & "_" & labBH.Text & "\" & labSFZH.Text
         Else
-            imagepath &= labXXBSM.Text & "\无身份证学生\" & labXXBSM.Text & "_" & labBH.Text & "_" & labXM.Text
+            imagepath &= labXXBSM.Text & "\无身份证学生\" & labXXBSM.Text & "_" & labNJ.Text & "_" & labBH.Text & "_" & labXM.Text
         End If
         imagepath &= ".jpg"
         '图片文件样式
         If File.Exists(imagepath) Then
             Me.UseWaitCursor = True
             Dim fs As New FileStream(imagepath, FileMode.Open, FileAccess.Read)
-            Dim newtuPianImage As Image = Image.FromStream(fs)
+            Dim newtuPianImage As Image
+            Using ls As Image = Image.FromStream(fs)
+                newtuPianImage = New Bitmap(ls) '流关闭后仍可使用的拷贝
+            End Using
 
             fs.Close()
 
@@ -415,7 +423,6 @@ Public Class frmMain
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Button1_Click(Me, Nothing)
-        BS.MoveNext()
     End Sub
 
     Private Sub btnWJDR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWJDR.Click
@@ -428,6 +435,7 @@ Public Class frmMain
         Dim myxiugai As New frmXiuGai
         myxiugai.PictureBox1.Image = Image.FromFile(OFD.FileName)
         myxiugai.ShowDialog()
+        myxiugai.PictureBox1.Image.Dispose() '释放导入的文件
         If myxiugai.success Then
             If syb = True Then
                 lsPic = WriteText(ChangePicResolution(myxiugai.PictureBox2.Image, kuandu, gaodu, fenbianlv), "请购买正式版")
@@ -457,7 +465,7 @@ Public Class frmMain
                 If Not (System.IO.Directory.Exists(imagepath & labXXBSM.Text & "\无身份证学生")) Then
                     System.IO.Directory.CreateDirectory(imagepath & labXXBSM.Text & "\无身份证学生")
                 End If
-                xxpath = imagepath & labXXBSM.Text & "\无身份证学生\" & labXXBSM.Text & "_" & labBH.Text & "_" & labXM.Text
+                xxpath = imagepath & labXXBSM.Text & "\无身份证学生\" & labXXBSM.Text & "_" & labNJ.Text & "_" & labBH.Text & "_" & labXM.Text
             End If
             zps += 1
             xxpath &= ".jpg"
@@ -488,7 +496,10 @@ Public Class frmMain
             bmp.Dispose()
 
             Dim fs As New FileStream(xxpath, FileMode.Open, FileAccess.Read)
-            Dim newtuPianImage As Image = Image.FromStream(fs)
+            Dim newtuPianImage As Image
+            Using ls As Image = Image.FromStream(fs)
+                newtuPianImage = New Bitmap(ls) '流关闭后仍可使用的拷贝
+            End Using
 
             fs.Close()
 
@@ -551,7 +562,7 @@ Public Class frmMain
             Dim xm As String = DataGridView1.Item(3, jh).Value
             Dim sfzh As String = IIf(IsDBNull(DataGridView1.Item(4, jh).Value), "", DataGridView1.Item(4, jh).Value)
             If sfzh = "" Then
-                If Not File.Exists(ydir & xxsbm & "\无身份证学生\" & xxsbm & "_" & bh & "_" & xm & ".jpg") Then
+                If Not File.Exists(ydir & xxsbm & "\无身份证学生\" & xxsbm & "_" & nj & "_" & bh & "_" & xm & ".jpg") Then
 
                     swr.WriteLine("第" & jh + 1 & "人：    " & xxsbm & "    " & nj & "    " & bh & "    " & xm & "    " & sfzh)
                     sl += 1

@@ -16,6 +16,7 @@ Public Class frmXiuGai
         Dim objBmp As New Bitmap(pic, pic.Width, pic.Height) '用于计算的图像拷贝
         Dim yuanW = objBmp.Width
         Dim yuanH = objBmp.Height
+        objBmp.Dispose()
 
         Dim h = CInt(yuanH * 0.9)
         Dim w As Integer = CInt(h * 0.8125)
@@ -56,11 +57,13 @@ Public Class frmXiuGai
         Dim img = New Rectangle(sx, sy, w, h)
         Dim fmt = objBmp.PixelFormat
         imgVal = objBmp.Clone(img, fmt)
+        objBmp.Dispose()
 
         Return imgVal
     End Function
 
     Private Sub tbX_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbX.Scroll
+        PictureBox2.Image.Dispose() '换下的预览图
         PictureBox2.Image = Cutzp(PictureBox1.Image, tbX.Value, tbY.Value)
     End Sub
 
@@ -70,6 +73,7 @@ Public Class frmXiuGai
     End Sub
 
     Private Sub tbY_Scroll(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tbY.Scroll
+        PictureBox2.Image.Dispose() '换下的预览图
         PictureBox2.Image = Cutzp(PictureBox1.Image, tbX.Value, tbY.Value)
     End Sub
 End Class

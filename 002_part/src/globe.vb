@@ -89,13 +89,18 @@ Module globe
 
         height1 = height0
         width1 = height0 * (ratioWidth / ratioHeight)
+        If width1 > width0 Then '图片比例更窄时按宽度裁剪高度
+            width1 = width0
+            height1 = width0 * (ratioHeight / ratioWidth)
+        End If
         '裁剪后图片的矩形
-        Dim recCut As Rectangle = New Rectangle((width0 - width1) / 2, 0, width1, height1)
+        Dim recCut As Rectangle = New Rectangle((width0 - width1) / 2, (height0 - height1) / 2, width1, height1)
 
         '裁剪
 
         Dim PixFormat As Drawing.Imaging.PixelFormat = startImage.PixelFormat
         Dim cutImage As Bitmap = startImage.Clone(recCut, PixFormat)
+        startImage.Dispose()
         Return cutImage
     End Function
     ''' <summary>
@@ -121,7 +126,9 @@ Module globe
         bmp.Dispose()
         Dim dIn As New FileStream(Path.Combine(Environment.CurrentDirectory, "ls" & ".jpg"), IO.FileMode.Open, IO.FileAccess.Read)
         Dim MinPica As Image
-        MinPica = Image.FromStream(dIn)
+        Using ls As Image = Image.FromStream(dIn)
+            MinPica = New Bitmap(ls) '流关闭后仍可使用的拷贝
+        End Using
 
         dIn.Close()
         Return MinPica
@@ -167,7 +174,10 @@ Module globe
     Function WriteText(ByVal img As Image, ByVal txt As String) As Image
         Dim g As Graphics
         g = Graphics.FromImage(img)
-        g.DrawString(txt, New Font("Arial", 20), Brushes.Red, CSng(img.Width / 4), CSng(img.Height / 2))
+        Using f As New Font("Arial", 20)
+            g.DrawString(txt, f, Brushes.Red, CSng(img.Width / 4), CSng(img.Height / 2))
+        End Using
+        g.Dispose()
 
         Return img
     End Function
@@ -180,10 +190,12 @@ Module globe
 
             myProcess.StartInfo.Arguments = ""
             myProcess.Start()
+            Return True
 
         Catch ex As System.ComponentModel.Win32Exception When Environment.OSVersion.Platform = PlatformID.Unix
             Try
                 Process.Start("xdg-open", """" & Pro & """")  ''Mono 6.6 起文档不再交给 xdg-open
+                Return True
             Catch
             End Try
         Catch ex As Exception

@@ -11,7 +11,8 @@ Sub ZipToFile(ByVal Dir As String, ByVal ZipFile As String)
 End Sub
 Sub UnZipToDir(ByVal file As String, ByVal dir As String)
     Dim unzipC As New UnZipFloClass
-    unzipC.unZipFile(file, dir)
+    Dim jg As String = unzipC.unZipFile(file, dir)
+    If jg.StartsWith("1; ") Then Throw New IOException(jg.Substring(3))  '解压失败
 
 End Sub
 End Class
@@ -22,11 +23,11 @@ Public Class ZipFloClass
         If strFile(strFile.Length - 1) <> Path.DirectorySeparatorChar Then
             strFile += Path.DirectorySeparatorChar
         End If
-        Dim s As New ZipOutputStream(File.Create(strZip))
-        s.SetLevel(6)
-        zipDir(strFile, s, strFile)
-        s.Finish()
-        s.Close()
+        Using s As New ZipOutputStream(File.Create(strZip))
+            s.SetLevel(6)
+            zipDir(strFile, s, strFile)
+            s.Finish()
+        End Using
 
     End Sub
 
@@ -68,9 +69,10 @@ End Class
 Public Class UnZipFloClass
     Public Function unZipFile(ByVal TargetFile As String, ByVal fileDir As String) As String
         Dim rootFile As String = " "
+        Dim strmZipInputStream As ZipInputStream = Nothing
+        Dim strmWriter As FileStream = Nothing
         Try
 
-            Dim strmZipInputStream As ZipInputStream
             strmZipInputStream = New ZipInputStream(File.OpenRead(TargetFile.Trim))
 
             Dim strFile As String
@@ -89,8 +91,8 @@ Public Class UnZipFloClass
                     If Not IsInsideDir(strBaseFull, fileDir + "\" + strPath + "\") Then
                         Continue While
                     End If
-                    If Not Directory.Exists(fileDir + "\" + strPath) Then
-                        strDirectory = fileDir + "\" + strPath
+                    strDirectory = fileDir + "\" + strPath
+                    If Not Directory.Exists(strDirectory) Then
                         Directory.CreateDirectory(strDirectory)
                     End If
                 ElseIf strPath = " " AndAlso strFileName <> "" Then
@@ -113,8 +115,6 @@ Public Class UnZipFloClass
                     If Not IsInsideDir(strBaseFull, strFile) Then
                         Continue While
                     End If
-
-                    Dim strmWriter As FileStream
 
                     strmWriter = File.Create(strFile)
 
@@ -141,6 +141,9 @@ Public Class UnZipFloClass
 
             Return "1; " + ex.Message
 
+        Finally
+            If strmWriter IsNot Nothing Then strmWriter.Close()
+            If strmZipInputStream IsNot Nothing Then strmZipInputStream.Close()
         End Try
     End Function
     Private Shared Function IsInsideDir(ByVal baseFull As String, ByVal target As String) As Boolean
