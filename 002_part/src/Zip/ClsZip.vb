@@ -1,7 +1,7 @@
 Imports System.IO
 Imports ICSharpCode.SharpZipLib.Core
 Imports ICSharpCode.SharpZipLib.Zip
-Imports ICSharpCode.SharpZipLib.Checksums
+Imports ICSharpCode.SharpZipLib.Checksum
 Namespace Zip
 Public Class RunZip
 
