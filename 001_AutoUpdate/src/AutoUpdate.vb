@@ -13,7 +13,7 @@ Public Class autoUpdate
     Private sj As Integer = 0
 
 
-    Private Sub frmMain_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub autoUpdate_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         SkinEngine1.SkinFile = My.Application.Info.DirectoryPath & "\skin.ssk"
         Timer1.Enabled = True
     End Sub
@@ -28,7 +28,7 @@ Public Class autoUpdate
         Dim dsLocalConfig As New DataSet        '将此客户端本地软件配置信息加载到dataset中，待判断更新、重启进程等操作（客户端）
         Dim dsUpdate As New DataSet
 
-        Dim lozaldoc As String      '更新下载到的目标目录
+        Dim localDoc As String      '更新下载到的目标目录
 
         Try
             '获取本地配置信息
@@ -47,8 +47,8 @@ Public Class autoUpdate
             '提取网站更新信息
             labRW.Text = "正在下载更新配置文件update.xml......"
             Application.DoEvents()
-            lozaldoc = basePath & CheckDir("update\update.xml")
-            DownFile(baseUrl & "update.xml", lozaldoc, "update.xml")
+            localDoc = basePath & CheckDir("update\update.xml")
+            DownFile(baseUrl & "update.xml", localDoc, "update.xml")
 
             '对比更新版本信息
             labRW.Text = "正在检查软件版本......"
@@ -107,14 +107,14 @@ Public Class autoUpdate
         End Try
     End Sub
 
-    '직접下载
+    '直接下载
     Public Function DownFile(ByVal url As String, ByVal Filename As String, ByVal shortfilename As String) As Boolean
         Try
             Dim hReq As HttpWebRequest = HttpWebRequest.Create(url)     '构造发起请求的HttpWebRequest对象
             Dim hResp As HttpWebResponse = hReq.GetResponse()           '获取请求的HttpWebResponse对象
             '获取初始数据
-            Dim totalDownloadedByte As Long = hResp.ContentLength                    '文件总大小
-            If totalDownloadedByte >= 0 Then jdXX.Maximum = totalDownloadedByte '长度未知时为-1
+            Dim totalFilesize As Long = hResp.ContentLength                    '文件总大小
+            If totalFilesize >= 0 Then jdXX.Maximum = totalFilesize '长度未知时为-1
 
             '把数据写入文件
             Dim respStream As Stream = hResp.GetResponseStream()                         '通过HttpWebResponse对象获取数据流的字节数组
@@ -128,7 +128,7 @@ Public Class autoUpdate
                 fs.Write(by, 0, osize)
                 jdXX.Value = Math.Min(CurrentFilesize, jdXX.Maximum)
                 osize = respStream.Read(by, 0, by.Length)
-                labXX.Text = shortfilename & "共" & Int(totalDownloadedByte / 1024) & "KB，已下载" & Int(CurrentFilesize / 1024) & "KB    " & Format(CurrentFilesize / totalDownloadedByte * 100, "0.0") & "%"
+                labXX.Text = shortfilename & "共" & Int(totalFilesize / 1024) & "KB，已下载" & Int(CurrentFilesize / 1024) & "KB    " & Format(CurrentFilesize / totalFilesize * 100, "0.0") & "%"
             End While
             fs.Close()
             hReq.Abort()
