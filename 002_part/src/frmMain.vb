@@ -30,7 +30,7 @@ Public Class frmMain
     Private Sub frmMain_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles Me.KeyDown
         e.Handled = True
         If (e.KeyCode = Keys.F1) And btnPZ.Enabled Then
-            Button1_Click(sender, e)
+            btnPZ_Click(sender, e)
         End If
         If e.KeyCode = Keys.Up Then
             BS.MovePrevious()
@@ -235,15 +235,15 @@ Public Class frmMain
             cmbDX.Items.Clear()
             videoCapabilities = videoDevice.VideoCapabilities
             snapshotCapabilities = videoDevice.SnapshotCapabilities
-            For Each capabiliy As VideoCapabilities In videoCapabilities
-                cmbDX.Items.Add(capabiliy.FrameSize)
+            For Each capability As VideoCapabilities In videoCapabilities
+                cmbDX.Items.Add(capability.FrameSize)
             Next
             cmbDX.SelectedIndex = 0
         End If
 
     End Sub
 
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPZ.Click
+    Private Sub btnPZ_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPZ.Click
         If Not (videoDevice Is Nothing) AndAlso videoDevice.ProvideSnapshots Then
             videoDevice.SimulateTrigger()
             btnPZ.Enabled = False
@@ -251,7 +251,6 @@ Public Class frmMain
     End Sub
 
     Private Sub picZP_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles picZP.Click
-        Dim myfrmZP As New frmZP
         frmZP.picZP.Image = picZP.Image
         frmZP.ShowDialog()
     End Sub
@@ -400,8 +399,8 @@ Public Class frmMain
 
     Private Sub DataGridView1_RowPostPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowPostPaintEventArgs) Handles DataGridView1.RowPostPaint
         Dim strRowNumber As String = (e.RowIndex + 1).ToString()
-        Dim RectangleF As New Rectangle(e.RowBounds.Location.X, e.RowBounds.Location.Y, DataGridView1.RowHeadersWidth - 4, e.RowBounds.Height)
-        TextRenderer.DrawText(e.Graphics, strRowNumber, DataGridView1.RowHeadersDefaultCellStyle.Font, RectangleF, DataGridView1.RowHeadersDefaultCellStyle.ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.Right)
+        Dim headerBounds As New Rectangle(e.RowBounds.Location.X, e.RowBounds.Location.Y, DataGridView1.RowHeadersWidth - 4, e.RowBounds.Height)
+        TextRenderer.DrawText(e.Graphics, strRowNumber, DataGridView1.RowHeadersDefaultCellStyle.Font, headerBounds, DataGridView1.RowHeadersDefaultCellStyle.ForeColor, TextFormatFlags.VerticalCenter Or TextFormatFlags.Right)
 
     End Sub
 
@@ -416,13 +415,13 @@ Public Class frmMain
     Private Sub labNJ_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles labNJ.TextChanged
     End Sub
 
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         Timer1.Interval = 5000
         Timer1.Enabled = True
     End Sub
 
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
-        Button1_Click(Me, Nothing)
+        btnPZ_Click(Me, Nothing)
     End Sub
 
     Private Sub btnWJDR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnWJDR.Click
