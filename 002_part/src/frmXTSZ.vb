@@ -37,10 +37,8 @@ Public Class frmXTSZ
                 numK.Value = CDec(kuandu)
                 numG.Value = CDec(gaodu)
         End Select
-        Dim fgg As String
         ' "0" means show the login window and any other value hides it, mirroring the save below.
-        fgg = iniF.ReadValue("setup", "show", "0")
-        If fgg = "0" Then
+        If iniF.ReadValue("setup", "show", "0") = "0" Then
             chkXS.Checked = True
         Else
             chkXS.Checked = False
@@ -68,31 +66,31 @@ Public Class frmXTSZ
             iniF.WriteValue("setup", "show", "1")
         End If
 
-        Dim kegu As String = ""
+        Dim pic As String = ""
         If rp1.Checked Then
-            kegu = "154,189,150.0"
+            pic = "154,189,150.0"
         End If
         If rp2.Checked Then
-            kegu = "205,252,200.0"
+            pic = "205,252,200.0"
         End If
         If rp3.Checked Then
-            kegu = "256,315,250.0"
+            pic = "256,315,250.0"
         End If
         If rp4.Checked Then
-            kegu = "307,378,300.0"
+            pic = "307,378,300.0"
         End If
         If rp5.Checked Then
-            kegu = "358,441,350.0"
+            pic = "358,441,350.0"
         End If
         If rp6.Checked Then
-            kegu = "409,504,400.0"
+            pic = "409,504,400.0"
         End If
         If rp7.Checked Then
             ' Same width,height,resolution order as the preset strings. Presets follow resolution
             ' × 26 or 32 mm ÷ 25.4, so 150 gives 154×189.
-            kegu = numK.Value & "," & numG.Value & "," & numFBL.Value
+            pic = numK.Value & "," & numG.Value & "," & numFBL.Value
         End If
-        iniF.WriteValue("setup", "pic", kegu)
+        iniF.WriteValue("setup", "pic", pic)
         MsgBox("数据保存成功！请重新启动软件！", MsgBoxStyle.Information, "提示")
         End
     End Sub
