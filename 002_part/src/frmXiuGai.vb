@@ -12,15 +12,11 @@ Public Class frmXiuGai
         wzX = 0
         wzY = 0
 
-        Dim pic = PictureBox1.Image
-        Dim objBmp As New Bitmap(pic, pic.Width, pic.Height) '用于计算的图像拷贝
-        Dim yuanW = objBmp.Width
-        Dim yuanH = objBmp.Height
-        objBmp.Dispose()
+        Dim yuanW = PictureBox1.Image.Width
+        Dim yuanH = PictureBox1.Image.Height
 
         Dim h = CInt(yuanH * 0.9)
-        Dim w As Integer = CInt(h * 0.8125)
-        Dim sy = CInt((yuanW - w) / 2)
+        Dim w As Integer = CInt(h * ratioWidth / ratioHeight)
 
         tbX.Minimum = w - yuanW
         tbX.Maximum = yuanW - w
@@ -42,9 +38,9 @@ Public Class frmXiuGai
         Dim yuanW = objBmp.Width
         Dim yuanH = objBmp.Height
 
-        ' Crop is 90% of source height at width 0.8125 of that; e.g. 400 high gives h 360, w 292.
+        ' Crop is 90% of source height at the photo's 26:32 ratio; e.g. 400 high gives h 360, w 292.
         Dim h = CInt(yuanH * 0.9)
-        Dim w As Integer = CInt(h * 0.8125)
+        Dim w As Integer = CInt(h * ratioWidth / ratioHeight)
         Dim sx = CInt((yuanW - w) / 2 + posX)
         ' With posY 0 the crop sits against the bottom edge.
         Dim sy = yuanH - h + posY
@@ -54,9 +50,9 @@ Public Class frmXiuGai
         If sy < 0 Then sx = 0
         If sy + h > yuanH Then sy = yuanH - h
 
-        Dim img = New Rectangle(sx, sy, w, h)
+        Dim rect = New Rectangle(sx, sy, w, h)
         Dim fmt = objBmp.PixelFormat
-        imgVal = objBmp.Clone(img, fmt)
+        imgVal = objBmp.Clone(rect, fmt)
         objBmp.Dispose()
 
         Return imgVal
