@@ -107,43 +107,38 @@ Module globe
     ''' 生成缩略图
     ''' </summary>
     ''' <param name="MaxPic">大图</param>
-    ''' <param name="Quility">缩略图质量</param>
+    ''' <param name="Quality">缩略图质量</param>
     ''' <returns>缩略图</returns>
     ''' <remarks></remarks>
-    Function GetMinPicQuility(ByVal MaxPic As Image, ByVal Quility As Integer) As Image
+    Function GetMinPicQuality(ByVal MaxPic As Image, ByVal Quality As Integer) As Image
         Dim eps As ImageCodecInfo() = Imaging.ImageCodecInfo.GetImageEncoders()
         Dim iE As ImageCodecInfo
         Dim jpegEncoder As ImageCodecInfo = Nothing
-        Dim bmp As Bitmap = New Bitmap(MaxPic)
         Dim eParams As EncoderParameters = New EncoderParameters()
         For Each iE In eps
             If iE.MimeType = "image/jpeg" Then
                 jpegEncoder = iE
             End If
         Next
-        eParams.Param(0) = New EncoderParameter(Imaging.Encoder.Quality, CLng(Quility))
+        eParams.Param(0) = New EncoderParameter(Imaging.Encoder.Quality, CLng(Quality))
         MaxPic.Save(Path.Combine(Environment.CurrentDirectory, "ls" & ".jpg"), jpegEncoder, eParams)
-        bmp.Dispose()
         Dim dIn As New FileStream(Path.Combine(Environment.CurrentDirectory, "ls" & ".jpg"), IO.FileMode.Open, IO.FileAccess.Read)
-        Dim MinPica As Image
+        Dim MinPic As Image
         Using ls As Image = Image.FromStream(dIn)
-            MinPica = New Bitmap(ls) '流关闭后仍可使用的拷贝
+            MinPic = New Bitmap(ls) '流关闭后仍可使用的拷贝
         End Using
 
         dIn.Close()
-        Return MinPica
+        Return MinPic
     End Function
-    Function SmallPic(ByVal strOldPic As Image, ByVal bfl As Single) As Image
+    Function SmallPic(ByVal oldPic As Image, ByVal bfl As Single) As Image
         Dim objNewPic As Bitmap
-        Dim objOldPic As Bitmap
         Try
-            objOldPic = strOldPic
-            objNewPic = New Bitmap(objOldPic, strOldPic.Width * bfl, strOldPic.Height * bfl)
+            objNewPic = New Bitmap(oldPic, oldPic.Width * bfl, oldPic.Height * bfl)
             Return objNewPic
         Catch ex As Exception
             Throw ex
         Finally
-            objOldPic = Nothing
             objNewPic = Nothing
         End Try
     End Function
